@@ -208,25 +208,8 @@ Public Class Form1
         End If
 
 
-        ' Read serverlist.txt and add URL to ComboBox
-        aplist = New ArrayList()
-        ' The file is read relative to the working directory, and Load fails if it is missing.
-        ' Blank lines are skipped both here and in the combo, so combo index i always matches
-        ' aplist(i).
-        Dim sr1 As New IO.StreamReader("serverlist.txt")
+        Read_ServerList()
         Dim ln As String
-
-        While sr1.Peek > -1
-            ln = sr1.ReadLine()
-            If Not ln.Equals("") Then
-                aplist.Add(ln)
-            End If
-        End While
-        sr1.Close()
-
-        For Each i As String In aplist
-            ComboBox1.Items.Add(i.Split(chr)(0))
-        Next
 
         ' Read config.txt
         Dim sr2 As New IO.StreamReader("config.txt")
@@ -260,6 +243,29 @@ Public Class Form1
             CheckBox1.Checked = False
         End If
 
+    End Sub
+
+    ' Read serverlist.txt and add URL to ComboBox. Form2 calls this again after it rewrites the file.
+    Public Sub Read_ServerList()
+        aplist = New ArrayList()
+        ' The file is read relative to the working directory, and Load fails if it is missing.
+        ' Blank lines are skipped both here and in the combo, so combo index i always matches
+        ' aplist(i).
+        Dim sr1 As New IO.StreamReader("serverlist.txt")
+        Dim ln As String
+
+        While sr1.Peek > -1
+            ln = sr1.ReadLine()
+            If Not ln.Equals("") Then
+                aplist.Add(ln)
+            End If
+        End While
+        sr1.Close()
+
+        ComboBox1.Items.Clear()
+        For Each i As String In aplist
+            ComboBox1.Items.Add(i.Split(chr)(0))
+        Next
     End Sub
 
     ''' <summary>
