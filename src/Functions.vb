@@ -129,13 +129,7 @@ Public Class Functions
 
 
         Catch ex As Exception
-            If languages.Equals("ZH-TW") Or languages.Equals("ZH-HK") Or languages.Equals("ZH-MO") Then
-                MsgBox("無法找到QuariNo系統")
-            ElseIf languages.Equals("ZH-CN") Then
-                MsgBox("无法找到QuariNo系统")
-            Else
-                MsgBox("Can't find QuariNo")
-            End If
+            ' str_return stays empty, so the check below shows the message once.
         End Try
 
 
