@@ -44,20 +44,18 @@ Public Class StartTests
                 UseFolder("A=127.0.0.1:1", advanced:=True)
                 Dim f = StartForm1()
                 Dim shown As New List(Of String)
-                Form2Action = Sub(d)
-                                  shown.Add(d.TextBox1.Text)
-                                  d.TextBox1.Text = "B=127.0.0.1:2" & vbCrLf & vbCrLf & "C=http://127.0.0.1:3"
-                                  d.Cancel_Button.PerformClick()
-                              End Sub
+                Dim edit = Function(ok As Boolean) New Action(Of WindowsApp1.Form2)(
+                    Sub(d)
+                        shown.Add(d.TextBox1.Text)
+                        d.TextBox1.Text = "B=127.0.0.1:2" & vbCrLf & vbCrLf & "C=http://127.0.0.1:3"
+                        Call If(ok, d.OK_Button, d.Cancel_Button).PerformClick()
+                    End Sub)
+                Form2Action = edit(False)
                 f.AP_Button.PerformClick()
                 Assert.Equal({"A=127.0.0.1:1"}, File.ReadAllLines("serverlist.txt"))
                 Assert.Equal({"A"}, f.ComboBox1.Items.Cast(Of String)())
 
-                Form2Action = Sub(d)
-                                  shown.Add(d.TextBox1.Text)
-                                  d.TextBox1.Text = "B=127.0.0.1:2" & vbCrLf & vbCrLf & "C=http://127.0.0.1:3"
-                                  d.OK_Button.PerformClick()
-                              End Sub
+                Form2Action = edit(True)
                 f.AP_Button.PerformClick()
                 Assert.Equal({"A=127.0.0.1:1", "A=127.0.0.1:1"}, shown)
                 Assert.Equal({"B=127.0.0.1:2", "C=http://127.0.0.1:3"}, File.ReadAllLines("serverlist.txt"))

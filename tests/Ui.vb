@@ -10,6 +10,7 @@ Public Module Ui
     Public ReadOnly Port As Integer = StartServer()
     Public ReadOnly Dialogs As New List(Of String)
     Public Form2Action As Action(Of WindowsApp1.Form2)
+    Private ReadOnly seen As New HashSet(Of Form)
     Private ReadOnly watcher As Thread = StartWatcher()
 
     Private Function FindRoot() As String
@@ -135,8 +136,6 @@ Public Module Ui
         t.Start()
         Return t
     End Function
-
-    Private ReadOnly seen As New HashSet(Of Form)
 
     Private Sub Watch()
         Do
