@@ -868,6 +868,7 @@ Public Class Form1
     End Sub
 
     Private Sub RadioButton1_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton1.CheckedChanged
+        If Not RadioButton1.Checked Then Return
         Try
             ComboBox1.Visible = False
             AP_Button.Visible = False
@@ -888,6 +889,7 @@ Public Class Form1
     End Sub
 
     Private Sub RadioButton2_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton2.CheckedChanged
+        If Not RadioButton2.Checked Then Return
         Try
             admin = True
             ComboBox1.Visible = True
@@ -1043,7 +1045,7 @@ Public Class Form1
                 btnText = Detail(1).ToString.Split(New String() {"###"}, 2, StringSplitOptions.None)(0)
                 Dim colorArr1 As Object = Detail(1).ToString.Split(New String() {"###"}, 2, StringSplitOptions.None)(1)
                 Button_Color(colorArr1.ToString.Trim, "1")
-                Button1.BackColor = btn1col1
+                BeginInvoke(New MethodInvoker(Sub() Button1.BackColor = btn1col1))
             End If
 
             Detail(1) = btnText.ToString
@@ -1066,7 +1068,7 @@ Public Class Form1
                 btnText = Detail1(1).ToString.Split(New String() {"###"}, 2, StringSplitOptions.None)(0)
                 Dim colorArr1 As Object = Detail1(1).ToString.Split(New String() {"###"}, 2, StringSplitOptions.None)(1)
                 Button_Color(colorArr1.ToString.Trim, "2")
-                Button2.BackColor = btn2col1
+                BeginInvoke(New MethodInvoker(Sub() Button2.BackColor = btn2col1))
             End If
 
             Detail1(1) = btnText.ToString
@@ -1083,7 +1085,7 @@ Public Class Form1
                 btnText = Detail2(1).ToString.Split(New String() {"###"}, 2, StringSplitOptions.None)(0)
                 Dim colorArr1 As Object = Detail2(1).ToString.Split(New String() {"###"}, 2, StringSplitOptions.None)(1)
                 Button_Color(colorArr1.ToString.Trim, "3")
-                Button3.BackColor = btn3col1
+                BeginInvoke(New MethodInvoker(Sub() Button3.BackColor = btn3col1))
             End If
 
             Detail2(1) = btnText.ToString
@@ -1102,7 +1104,7 @@ Public Class Form1
                 btnText = Detail3(1).ToString.Split(New String() {"###"}, 2, StringSplitOptions.None)(0)
                 Dim colorArr1 As Object = Detail3(1).ToString.Split(New String() {"###"}, 2, StringSplitOptions.None)(1)
                 Button_Color(colorArr1.ToString.Trim, "4")
-                Button4.BackColor = btn4col1
+                BeginInvoke(New MethodInvoker(Sub() Button4.BackColor = btn4col1))
             End If
 
             Detail3(1) = btnText.ToString
@@ -1120,7 +1122,7 @@ Public Class Form1
                 btnText = Detail4(1).ToString.Split(New String() {"###"}, 2, StringSplitOptions.None)(0)
                 Dim colorArr1 As Object = Detail4(1).ToString.Split(New String() {"###"}, 2, StringSplitOptions.None)(1)
                 Button_Color(colorArr1.ToString.Trim, "5")
-                Button5.BackColor = btn5col1
+                BeginInvoke(New MethodInvoker(Sub() Button5.BackColor = btn5col1))
             End If
 
             Detail4(1) = btnText.ToString
@@ -1138,7 +1140,7 @@ Public Class Form1
                 btnText = Detail5(1).ToString.Split(New String() {"###"}, 2, StringSplitOptions.None)(0)
                 Dim colorArr1 As Object = Detail5(1).ToString.Split(New String() {"###"}, 2, StringSplitOptions.None)(1)
                 Button_Color(colorArr1.ToString.Trim, "6")
-                Button6.BackColor = btn6col1
+                BeginInvoke(New MethodInvoker(Sub() Button6.BackColor = btn6col1))
             End If
 
             Detail5(1) = btnText.ToString

@@ -102,7 +102,6 @@ Public Class Functions
             jar = "linux_" & jar
         End If
 
-        Dim url_web = url.Split(chr2)(0) & "//" & url.Split(chr2)(2) & "/DravonexJWS/WEB_IDXL024?QUARINO=THIS_IS_QUARINO"
         Dim base64_get As String = ""
         Dim str_return As String = ""
 
@@ -110,6 +109,7 @@ Public Class Functions
             If url.EndsWith("(!WEB)") Then
                 str_return = "QUARINO_IS_NO_1"
             Else
+                Dim url_web = url.Split(chr2)(0) & "//" & url.Split(chr2)(2) & "/DravonexJWS/WEB_IDXL024?QUARINO=THIS_IS_QUARINO"
                 Dim oWebClient As New Net.WebClient
                 base64_get = oWebClient.DownloadString(url_web)
 

@@ -12,10 +12,8 @@ Public Class LaunchTests
         f.version = version
         f.linux = linux
         f.languages = "EN-US"
-        ' The launcher runs it on a worker thread, where a failure shows its message box.
-        Dim worker As New Thread(AddressOf f.StartStandalone)
-        worker.Start()
-        WaitFor(Function() success.HasValue)
+        ' On this test's thread, so that what it throws fails the test; a failure shows its message box.
+        f.StartStandalone()
         Return success
     End Function
 
@@ -42,11 +40,13 @@ Public Class LaunchTests
             End Sub)
     End Sub
 
-    <Fact>
-    Public Sub StartStandalone_WithoutTheHandshake_RunsNoJava_AndReportsFalse()
+    <Theory>
+    <InlineData("http://127.0.0.1:1/forms")>
+    <InlineData("127.0.0.1:1/forms")>
+    Public Sub StartStandalone_WithoutTheHandshake_RunsNoJava_AndReportsFalse(url As String)
         Run(Sub()
                 UseFolder()
-                Assert.False(Launch("http://127.0.0.1:1/forms", "12.2.1.3", False))
+                Assert.False(Launch(url, "12.2.1.3", False))
                 Assert.Empty(Logs())
                 Assert.Equal({"Can't find QuariNo"}, Dialogs)
             End Sub)

@@ -19,14 +19,16 @@ Public Class StartTests
     Public Sub AdvancedMode_ShowsTheServerList_LoadsTheChosenServer_AndIsSaved()
         Run(Sub()
                 Serve("VERSION=12.2.1.3" & vbCrLf & "Live=http://127.0.0.1:{port}/forms")
-                UseFolder("Down=127.0.0.1:1" & vbCrLf & "Up=http://127.0.0.1:{port}")
+                UseFolder("Local=127.0.0.1:{port}" & vbCrLf & "Up=http://127.0.0.1:{port}")
                 Dim f = StartForm1()
-                Assert.True(f.Label2.Visible)
+                Assert.True(f.Button1.Visible)
                 f.admin_button.PerformClick()
                 Assert.True(f.GroupBox1.Visible)
                 f.RadioButton2.PerformClick()
                 WaitFor(Function() f.End_button.Enabled)
                 Assert.True(f.ComboBox1.Visible)
+                ' No server is loaded again, and no environment shows, until one is chosen.
+                Assert.False(f.Button1.Visible)
                 Assert.Equal({"Advanced_Mode = True", "Automatically_Close = False"}, File.ReadAllLines("config.txt"))
                 f.ComboBox1.SelectedIndex = 1
                 WaitFor(Function() f.Button1.Visible)
