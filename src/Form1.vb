@@ -299,8 +299,10 @@ Public Class Form1
         ' Set form AcceptButton and CancelButton
         form.AcceptButton = okButton
 
-        ' Show the form as a dialog and return the result
-        Return form.ShowDialog()
+        ' Show the form as a dialog, dispose it, and return the result
+        Using form
+            Return form.ShowDialog()
+        End Using
     End Function
 
     ''' <summary>
@@ -447,6 +449,7 @@ Public Class Form1
             Dim thread1 As New Threading.Thread(AddressOf Functions.ReadEnvList)
             ' FinishedCounting1 is raised from the worker, which is why its handler touches the
             ' visible controls only through BeginInvoke.
+            RemoveHandler Functions.FinishedCounting1, AddressOf FinishedCounting1EventHandler
             AddHandler Functions.FinishedCounting1, AddressOf FinishedCounting1EventHandler
             thread1.Start()
 
@@ -498,6 +501,7 @@ Public Class Form1
         Functions.languages = languages
 
         Dim thread2 As New Threading.Thread(AddressOf Functions.StartStandalone)
+        RemoveHandler Functions.FinishedCounting2, AddressOf FinishedCounting2EventHandler
         AddHandler Functions.FinishedCounting2, AddressOf FinishedCounting2EventHandler
         thread2.Start()
     End Sub
@@ -659,8 +663,8 @@ Public Class Form1
         Using brush As New SolidBrush(button.BackColor)
             e.Graphics.FillRectangle(brush, e.ClipRectangle)
         End Using
-        ControlPaint.DrawBorder(e.Graphics, e.ClipRectangle, button.FlatAppearance.BorderColor, ButtonBorderStyle.Solid)
-        TextRenderer.DrawText(e.Graphics, button.Text, button.Font, e.ClipRectangle, button.ForeColor, TextFormatFlags.HorizontalCenter Or TextFormatFlags.VerticalCenter)
+        ControlPaint.DrawBorder(e.Graphics, button.ClientRectangle, button.FlatAppearance.BorderColor, ButtonBorderStyle.Solid)
+        TextRenderer.DrawText(e.Graphics, button.Text, button.Font, button.ClientRectangle, button.ForeColor, TextFormatFlags.HorizontalCenter Or TextFormatFlags.VerticalCenter)
     End Sub
 
     ''' <summary>
@@ -686,8 +690,8 @@ Public Class Form1
         Using brush As New SolidBrush(button.BackColor)
             e.Graphics.FillRectangle(brush, e.ClipRectangle)
         End Using
-        ControlPaint.DrawBorder(e.Graphics, e.ClipRectangle, button.FlatAppearance.BorderColor, ButtonBorderStyle.Solid)
-        TextRenderer.DrawText(e.Graphics, button.Text, button.Font, e.ClipRectangle, button.ForeColor, TextFormatFlags.HorizontalCenter Or TextFormatFlags.VerticalCenter)
+        ControlPaint.DrawBorder(e.Graphics, button.ClientRectangle, button.FlatAppearance.BorderColor, ButtonBorderStyle.Solid)
+        TextRenderer.DrawText(e.Graphics, button.Text, button.Font, button.ClientRectangle, button.ForeColor, TextFormatFlags.HorizontalCenter Or TextFormatFlags.VerticalCenter)
     End Sub
 
     Private Sub Button2_MouseDown(sender As Object, e As MouseEventArgs) Handles Button2.MouseDown
@@ -709,8 +713,8 @@ Public Class Form1
             e.Graphics.FillRectangle(brush, e.ClipRectangle)
         End Using
 
-        ControlPaint.DrawBorder(e.Graphics, e.ClipRectangle, button.FlatAppearance.BorderColor, ButtonBorderStyle.Solid)
-        TextRenderer.DrawText(e.Graphics, button.Text, button.Font, e.ClipRectangle, button.ForeColor, TextFormatFlags.HorizontalCenter Or TextFormatFlags.VerticalCenter)
+        ControlPaint.DrawBorder(e.Graphics, button.ClientRectangle, button.FlatAppearance.BorderColor, ButtonBorderStyle.Solid)
+        TextRenderer.DrawText(e.Graphics, button.Text, button.Font, button.ClientRectangle, button.ForeColor, TextFormatFlags.HorizontalCenter Or TextFormatFlags.VerticalCenter)
     End Sub
 
     Private Sub Button3_MouseDown(sender As Object, e As MouseEventArgs) Handles Button3.MouseDown
@@ -732,8 +736,8 @@ Public Class Form1
             e.Graphics.FillRectangle(brush, e.ClipRectangle)
         End Using
 
-        ControlPaint.DrawBorder(e.Graphics, e.ClipRectangle, button.FlatAppearance.BorderColor, ButtonBorderStyle.Solid)
-        TextRenderer.DrawText(e.Graphics, button.Text, button.Font, e.ClipRectangle, button.ForeColor, TextFormatFlags.HorizontalCenter Or TextFormatFlags.VerticalCenter)
+        ControlPaint.DrawBorder(e.Graphics, button.ClientRectangle, button.FlatAppearance.BorderColor, ButtonBorderStyle.Solid)
+        TextRenderer.DrawText(e.Graphics, button.Text, button.Font, button.ClientRectangle, button.ForeColor, TextFormatFlags.HorizontalCenter Or TextFormatFlags.VerticalCenter)
     End Sub
 
     Private Sub Button4_MouseDown(sender As Object, e As MouseEventArgs) Handles Button4.MouseDown
@@ -755,8 +759,8 @@ Public Class Form1
             e.Graphics.FillRectangle(brush, e.ClipRectangle)
         End Using
 
-        ControlPaint.DrawBorder(e.Graphics, e.ClipRectangle, button.FlatAppearance.BorderColor, ButtonBorderStyle.Solid)
-        TextRenderer.DrawText(e.Graphics, button.Text, button.Font, e.ClipRectangle, button.ForeColor, TextFormatFlags.HorizontalCenter Or TextFormatFlags.VerticalCenter)
+        ControlPaint.DrawBorder(e.Graphics, button.ClientRectangle, button.FlatAppearance.BorderColor, ButtonBorderStyle.Solid)
+        TextRenderer.DrawText(e.Graphics, button.Text, button.Font, button.ClientRectangle, button.ForeColor, TextFormatFlags.HorizontalCenter Or TextFormatFlags.VerticalCenter)
     End Sub
 
     Private Sub Button5_MouseDown(sender As Object, e As MouseEventArgs) Handles Button5.MouseDown
@@ -779,8 +783,8 @@ Public Class Form1
             e.Graphics.FillRectangle(brush, e.ClipRectangle)
         End Using
 
-        ControlPaint.DrawBorder(e.Graphics, e.ClipRectangle, button.FlatAppearance.BorderColor, ButtonBorderStyle.Solid)
-        TextRenderer.DrawText(e.Graphics, button.Text, button.Font, e.ClipRectangle, button.ForeColor, TextFormatFlags.HorizontalCenter Or TextFormatFlags.VerticalCenter)
+        ControlPaint.DrawBorder(e.Graphics, button.ClientRectangle, button.FlatAppearance.BorderColor, ButtonBorderStyle.Solid)
+        TextRenderer.DrawText(e.Graphics, button.Text, button.Font, button.ClientRectangle, button.ForeColor, TextFormatFlags.HorizontalCenter Or TextFormatFlags.VerticalCenter)
     End Sub
 
 
@@ -806,12 +810,12 @@ Public Class Form1
     Private Sub AP_Button_MouseDown(sender As Object, e As MouseEventArgs) Handles AP_Button.MouseDown
         ' This swaps in the pressed image while the mouse is held down; MouseUp puts the normal
         ' image back.
-        AP_Button.BackgroundImage = Bitmap.FromHbitmap(My.Resources.按鈕3_2_25x25.GetHbitmap())
+        AP_Button.BackgroundImage = My.Resources.按鈕3_2_25x25
         AP_Button.Padding = New Padding(2, 2, 0, 0)
     End Sub
 
     Private Sub AP_Button_MouseUp(sender As Object, e As MouseEventArgs) Handles AP_Button.MouseUp
-        AP_Button.BackgroundImage = Bitmap.FromHbitmap(My.Resources.按鈕3_1_25x25.GetHbitmap())
+        AP_Button.BackgroundImage = My.Resources.按鈕3_1_25x25
         AP_Button.Padding = New Padding(0, 0, 0, 0)
     End Sub
 
@@ -826,6 +830,7 @@ Public Class Form1
     ''' </summary>
     Private Sub Hide_Button_Click(sender As Object, e As EventArgs) Handles Hide_Button.Click
         GroupBox1.Visible = False
+        If notifyIcon1 IsNot Nothing Then notifyIcon1.Dispose()
         components = New System.ComponentModel.Container()
         notifyIcon1 = New System.Windows.Forms.NotifyIcon(components)
         notifyIcon1.Icon = New Icon("quarino logo.ico")

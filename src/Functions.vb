@@ -38,33 +38,33 @@ Public Class Functions
 
         Try
 
-            Dim client As New Net.WebClient()
-            Dim textFile As IO.StreamReader = New IO.StreamReader(client.OpenRead(address))
-            temp = {"", "", "", "", "", ""}
-            Dim i As Integer = 0
-            Do While textFile.Peek > -1
-                Dim row As String = textFile.ReadLine
-                If row.Equals("") Then
-                Else
-                    If row.ToUpper.StartsWith("VERSION=") Then
-                        newVersion = row.Split(chr)(1)
-                    ElseIf row.ToUpper.StartsWith("LINUX=") Then
-                        If row.ToUpper.Split(chr)(1).Equals("TRUE") Then
-                            isLinux = True
-                        End If
+            Using client As New Net.WebClient(), textFile As IO.StreamReader = New IO.StreamReader(client.OpenRead(address))
+                temp = {"", "", "", "", "", ""}
+                Dim i As Integer = 0
+                Do While textFile.Peek > -1
+                    Dim row As String = textFile.ReadLine
+                    If row.Equals("") Then
                     Else
-                        If i < 6 Then
-                            If row.StartsWith("(!WEB)") Then
-                                row = row.Replace("(!WEB)", "") & "(!WEB)"
+                        If row.ToUpper.StartsWith("VERSION=") Then
+                            newVersion = row.Split(chr)(1)
+                        ElseIf row.ToUpper.StartsWith("LINUX=") Then
+                            If row.ToUpper.Split(chr)(1).Equals("TRUE") Then
+                                isLinux = True
                             End If
-                            temp(i) = row
-                            i += 1
                         Else
+                            If i < 6 Then
+                                If row.StartsWith("(!WEB)") Then
+                                    row = row.Replace("(!WEB)", "") & "(!WEB)"
+                                End If
+                                temp(i) = row
+                                i += 1
+                            Else
+                            End If
                         End If
                     End If
-                End If
-            Loop
-            textFile.Close()
+                Loop
+                textFile.Close()
+            End Using
 
         Catch ex As ArgumentException
             temp = {"", "", "", "", "", ""}
