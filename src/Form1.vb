@@ -447,10 +447,10 @@ Public Class Form1
 
             Functions.address = address
             Dim thread1 As New Threading.Thread(AddressOf Functions.ReadEnvList)
-            ' FinishedCounting1 is raised from the worker, which is why its handler touches the
+            ' ReadEnvListFinished is raised from the worker, which is why its handler touches the
             ' visible controls only through BeginInvoke.
-            RemoveHandler Functions.FinishedCounting1, AddressOf FinishedCounting1EventHandler
-            AddHandler Functions.FinishedCounting1, AddressOf FinishedCounting1EventHandler
+            RemoveHandler Functions.ReadEnvListFinished, AddressOf ReadEnvListFinishedEventHandler
+            AddHandler Functions.ReadEnvListFinished, AddressOf ReadEnvListFinishedEventHandler
             thread1.Start()
 
         Catch Ex As ArgumentException
@@ -501,8 +501,8 @@ Public Class Form1
         Functions.languages = languages
 
         Dim thread2 As New Threading.Thread(AddressOf Functions.StartStandalone)
-        RemoveHandler Functions.FinishedCounting2, AddressOf FinishedCounting2EventHandler
-        AddHandler Functions.FinishedCounting2, AddressOf FinishedCounting2EventHandler
+        RemoveHandler Functions.StartStandaloneFinished, AddressOf StartStandaloneFinishedEventHandler
+        AddHandler Functions.StartStandaloneFinished, AddressOf StartStandaloneFinishedEventHandler
         thread2.Start()
     End Sub
 
@@ -1019,7 +1019,7 @@ Public Class Form1
     End Sub
 
     'Handle the ReadEnvList event from Class Function 
-    Public Sub FinishedCounting1EventHandler(list As String(), version As String, linux As Boolean)
+    Public Sub ReadEnvListFinishedEventHandler(list As String(), version As String, linux As Boolean)
 
         ' The version from the server decides which Java check the Button*_Click handlers apply,
         ' so it must be set before any environment button is enabled.
@@ -1166,10 +1166,10 @@ Public Class Form1
 
     End Sub
     'Handle the StartStandalone event from Class Function
-    Public Sub FinishedCounting2EventHandler(bool As Boolean)
+    Public Sub StartStandaloneFinishedEventHandler(success As Boolean)
         ' The form closes only when auto close is on and the launch reported True. Timer1 is
         ' re-enabled either way.
-        If auto_close = True And bool = True Then
+        If auto_close = True And success = True Then
             BeginInvoke(New Delegate5(AddressOf DelegateMethod5), Me)
         End If
         BeginInvoke(New Delegate4(AddressOf DelegateMethod4), Timer1)

@@ -1,6 +1,6 @@
 Public Class Functions
-    Public Event FinishedCounting1(list() As String, version As String, linux As Boolean)
-    Public Event FinishedCounting2([bool] As Boolean)
+    Public Event ReadEnvListFinished(list() As String, version As String, linux As Boolean)
+    Public Event StartStandaloneFinished(success As Boolean)
 
     Private Const BASE_LOG_DIR_RELATIVE As String = "./log/"
     Private Const LOG_FILE_PREFIX As String = "ERP_log_"
@@ -74,7 +74,7 @@ Public Class Functions
 
 
 
-        RaiseEvent FinishedCounting1(temp, newVersion, isLinux)
+        RaiseEvent ReadEnvListFinished(temp, newVersion, isLinux)
     End Sub
 
     Dim chr As String = "="
@@ -199,7 +199,7 @@ Public Class Functions
             End Try
         End If
 
-        RaiseEvent FinishedCounting2(success)
+        RaiseEvent StartStandaloneFinished(success)
     End Sub
 
     Public address As String

@@ -4,7 +4,7 @@ Public Class EnvListTests
     Private Function Read(address As String) As Object()
         Dim result As Object() = Nothing
         Dim f As New WindowsApp1.Functions()
-        AddHandler f.FinishedCounting1, Sub(list, version, linux) result = {list, version, linux}
+        AddHandler f.ReadEnvListFinished, Sub(list, version, linux) result = {list, version, linux}
         f.address = address
         f.ReadEnvList()
         Return result

@@ -6,7 +6,7 @@ Public Class LaunchTests
     Private Function Launch(url As String, version As String, linux As Boolean) As Boolean?
         Dim success As Boolean? = Nothing
         Dim f As New WindowsApp1.Functions()
-        AddHandler f.FinishedCounting2, Sub(ok) success = ok
+        AddHandler f.StartStandaloneFinished, Sub(ok) success = ok
         f.url = url
         f.JavaHome = Path.Combine(Root, "stubs", "java") & "\bin"
         f.version = version
