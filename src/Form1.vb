@@ -389,7 +389,7 @@ Public Class Form1
 
     ''' <summary>
     ''' Everything is disabled while the worker thread loads the list, so the user can't start a
-    ''' second load or launch an environment from the old list. DelegateMethod3 re-enables the
+    ''' second load or launch an environment from the old list. EndLoading re-enables the
     ''' controls when loading finishes.
     ''' </summary>
     Private Sub ComboBox1_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ComboBox1.SelectedIndexChanged
@@ -1054,12 +1054,12 @@ Public Class Form1
             End If
 
             Detail(1) = btnText.ToString
-            BeginInvoke(New Delegate1(AddressOf DelegateMethod1), Detail)
+            BeginInvoke(New ShowEnvButtonDelegate(AddressOf ShowEnvButton), Detail)
         Else
             Detail(0) = Label2
             Detail(1) = ComboBox1
 
-            BeginInvoke(New Delegate2(AddressOf DelegateMethod2), Detail)
+            BeginInvoke(New ShowUnableToConnectDelegate(AddressOf ShowUnableToConnect), Detail)
         End If
 
         'button 2'
@@ -1077,7 +1077,7 @@ Public Class Form1
             End If
 
             Detail1(1) = btnText.ToString
-            BeginInvoke(New Delegate1(AddressOf DelegateMethod1), Detail1)
+            BeginInvoke(New ShowEnvButtonDelegate(AddressOf ShowEnvButton), Detail1)
         End If
 
         'button 3'
@@ -1094,7 +1094,7 @@ Public Class Form1
             End If
 
             Detail2(1) = btnText.ToString
-            BeginInvoke(New Delegate1(AddressOf DelegateMethod1), Detail2)
+            BeginInvoke(New ShowEnvButtonDelegate(AddressOf ShowEnvButton), Detail2)
 
         End If
 
@@ -1113,7 +1113,7 @@ Public Class Form1
             End If
 
             Detail3(1) = btnText.ToString
-            BeginInvoke(New Delegate1(AddressOf DelegateMethod1), Detail3)
+            BeginInvoke(New ShowEnvButtonDelegate(AddressOf ShowEnvButton), Detail3)
         End If
 
         'button 5'
@@ -1131,7 +1131,7 @@ Public Class Form1
             End If
 
             Detail4(1) = btnText.ToString
-            BeginInvoke(New Delegate1(AddressOf DelegateMethod1), Detail4)
+            BeginInvoke(New ShowEnvButtonDelegate(AddressOf ShowEnvButton), Detail4)
         End If
 
         'button 6'
@@ -1149,7 +1149,7 @@ Public Class Form1
             End If
 
             Detail5(1) = btnText.ToString
-            BeginInvoke(New Delegate1(AddressOf DelegateMethod1), Detail5)
+            BeginInvoke(New ShowEnvButtonDelegate(AddressOf ShowEnvButton), Detail5)
         End If
 
         ' This is queued after the button updates and BeginInvoke calls run in the order posted.
@@ -1162,7 +1162,7 @@ Public Class Form1
         Details(3) = admin_button
         Details(4) = Hide_Button
         Details(5) = End_button
-        BeginInvoke(New Delegate3(AddressOf DelegateMethod3), Details)
+        BeginInvoke(New EndLoadingDelegate(AddressOf EndLoading), Details)
 
     End Sub
     'Handle the StartStandalone event from Class Function
@@ -1170,13 +1170,13 @@ Public Class Form1
         ' The form closes only when auto close is on and the launch reported True. Timer1 is
         ' re-enabled either way.
         If auto_close = True And success = True Then
-            BeginInvoke(New Delegate5(AddressOf DelegateMethod5), Me)
+            BeginInvoke(New CloseFormDelegate(AddressOf CloseForm), Me)
         End If
-        BeginInvoke(New Delegate4(AddressOf DelegateMethod4), Timer1)
+        BeginInvoke(New EnableTimerDelegate(AddressOf EnableTimer), Timer1)
     End Sub
 
     'Delegate methods to update UI Elements
-    Public Sub DelegateMethod1(ByVal Control As Button, ByVal str As String)
+    Public Sub ShowEnvButton(ByVal Control As Button, ByVal str As String)
         ' This runs on the UI thread through BeginInvoke; it shows and enables a button only once
         ' its text is set.
         Control.Text = str
@@ -1184,12 +1184,12 @@ Public Class Form1
         Control.Visible = True
     End Sub
 
-    Public Sub DelegateMethod2(ByVal lab As Label, ByVal combo As ComboBox)
+    Public Sub ShowUnableToConnect(ByVal lab As Label, ByVal combo As ComboBox)
         lab.Visible = True
         combo.Text = ""
     End Sub
 
-    Public Sub DelegateMethod3(ByVal pic As PictureBox, ByVal combo As ComboBox, ByVal apb As Button, ByVal adb As Button, ByVal hib As Button, ByVal endb As Button)
+    Public Sub EndLoading(ByVal pic As PictureBox, ByVal combo As ComboBox, ByVal apb As Button, ByVal adb As Button, ByVal hib As Button, ByVal endb As Button)
         pic.Visible = False
         combo.Enabled = True
         apb.Enabled = True
@@ -1198,7 +1198,7 @@ Public Class Form1
         endb.Enabled = True
     End Sub
 
-    Public Sub DelegateMethod4(ByVal time As Timer)
+    Public Sub EnableTimer(ByVal time As Timer)
         time.Enabled = True
     End Sub
 
@@ -1206,11 +1206,11 @@ Public Class Form1
     ''' The argument arrays passed to BeginInvoke must match these parameter lists in count, order
     ''' and type, or the call fails when the UI thread runs it.
     ''' </summary>
-    Public Delegate Sub Delegate1(ByVal Control As Button, ByVal str As String)
-    Public Delegate Sub Delegate2(ByVal lab As Label, ByVal combo As ComboBox)
-    Public Delegate Sub Delegate3(ByVal pic As PictureBox, ByVal combo As ComboBox, ByVal apb As Button, ByVal adb As Button, ByVal hib As Button, ByVal endb As Button)
-    Public Delegate Sub Delegate4(ByVal time As Timer)
-    Public Delegate Sub Delegate5(ByVal form1 As Form)
+    Public Delegate Sub ShowEnvButtonDelegate(ByVal Control As Button, ByVal str As String)
+    Public Delegate Sub ShowUnableToConnectDelegate(ByVal lab As Label, ByVal combo As ComboBox)
+    Public Delegate Sub EndLoadingDelegate(ByVal pic As PictureBox, ByVal combo As ComboBox, ByVal apb As Button, ByVal adb As Button, ByVal hib As Button, ByVal endb As Button)
+    Public Delegate Sub EnableTimerDelegate(ByVal time As Timer)
+    Public Delegate Sub CloseFormDelegate(ByVal form1 As Form)
 
     Private Sub ComboBox1_Click(sender As Object, e As EventArgs) Handles ComboBox1.Click
         GroupBox1.Visible = False
@@ -1257,7 +1257,7 @@ Public Class Form1
     End Sub
 
 
-    Public Sub DelegateMethod5(ByVal form1 As Form)
+    Public Sub CloseForm(ByVal form1 As Form)
         form1.Close()
     End Sub
 
