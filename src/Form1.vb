@@ -1032,124 +1032,124 @@ Public Class Form1
         ' Each button gets its own argument array because BeginInvoke returns before the UI thread
         ' runs the call. Sharing one array would let later buttons overwrite arguments that are
         ' still queued.
+        Dim Detail6(1) As Object
         Dim Detail5(1) As Object
         Dim Detail4(1) As Object
         Dim Detail3(1) As Object
         Dim Detail2(1) As Object
         Dim Detail1(1) As Object
-        Dim Detail(1) As Object
         'button 1'
         If Not list(0).Equals("") Then
-            Detail(0) = Button1
-            Detail(1) = list(0).Split(chr, 2)(0)
+            Detail1(0) = Button1
+            Detail1(1) = list(0).Split(chr, 2)(0)
 
             'Split
-            Dim btnText As Object = Detail(1)
+            Dim btnText As Object = Detail1(1)
             ' The text stays typed As Object, so Contains and Split here bind late at run time.
             If btnText.Contains("###") Then
-                btnText = Detail(1).ToString.Split(New String() {"###"}, 2, StringSplitOptions.None)(0)
-                Dim colorArr1 As Object = Detail(1).ToString.Split(New String() {"###"}, 2, StringSplitOptions.None)(1)
+                btnText = Detail1(1).ToString.Split(New String() {"###"}, 2, StringSplitOptions.None)(0)
+                Dim colorArr1 As Object = Detail1(1).ToString.Split(New String() {"###"}, 2, StringSplitOptions.None)(1)
                 Button_Color(colorArr1.ToString.Trim, "1")
                 BeginInvoke(New MethodInvoker(Sub() Button1.BackColor = btn1col1))
             End If
 
-            Detail(1) = btnText.ToString
-            BeginInvoke(New ShowEnvButtonDelegate(AddressOf ShowEnvButton), Detail)
+            Detail1(1) = btnText.ToString
+            BeginInvoke(New ShowEnvButtonDelegate(AddressOf ShowEnvButton), Detail1)
         Else
-            Detail(0) = Label2
-            Detail(1) = ComboBox1
+            Detail1(0) = Label2
+            Detail1(1) = ComboBox1
 
-            BeginInvoke(New ShowUnableToConnectDelegate(AddressOf ShowUnableToConnect), Detail)
+            BeginInvoke(New ShowUnableToConnectDelegate(AddressOf ShowUnableToConnect), Detail1)
         End If
 
         'button 2'
         If Not list(1).Equals("") Then
-            Detail1(0) = Button2
-            Detail1(1) = list(1).Split(chr, 2)(0)
+            Detail2(0) = Button2
+            Detail2(1) = list(1).Split(chr, 2)(0)
 
-            'Split
-            Dim btnText As Object = Detail1(1)
-            If btnText.Contains("###") Then
-                btnText = Detail1(1).ToString.Split(New String() {"###"}, 2, StringSplitOptions.None)(0)
-                Dim colorArr1 As Object = Detail1(1).ToString.Split(New String() {"###"}, 2, StringSplitOptions.None)(1)
-                Button_Color(colorArr1.ToString.Trim, "2")
-                BeginInvoke(New MethodInvoker(Sub() Button2.BackColor = btn2col1))
-            End If
-
-            Detail1(1) = btnText.ToString
-            BeginInvoke(New ShowEnvButtonDelegate(AddressOf ShowEnvButton), Detail1)
-        End If
-
-        'button 3'
-        If Not list(2).Equals("") Then
-            Detail2(0) = Button3
-            Detail2(1) = list(2).Split(chr, 2)(0)
             'Split
             Dim btnText As Object = Detail2(1)
             If btnText.Contains("###") Then
                 btnText = Detail2(1).ToString.Split(New String() {"###"}, 2, StringSplitOptions.None)(0)
                 Dim colorArr1 As Object = Detail2(1).ToString.Split(New String() {"###"}, 2, StringSplitOptions.None)(1)
-                Button_Color(colorArr1.ToString.Trim, "3")
-                BeginInvoke(New MethodInvoker(Sub() Button3.BackColor = btn3col1))
+                Button_Color(colorArr1.ToString.Trim, "2")
+                BeginInvoke(New MethodInvoker(Sub() Button2.BackColor = btn2col1))
             End If
 
             Detail2(1) = btnText.ToString
             BeginInvoke(New ShowEnvButtonDelegate(AddressOf ShowEnvButton), Detail2)
-
         End If
 
-        'button 4'
-        If Not list(3).Equals("") Then
-            Detail3(0) = Button4
-            Detail3(1) = list(3).Split(chr, 2)(0)
-
+        'button 3'
+        If Not list(2).Equals("") Then
+            Detail3(0) = Button3
+            Detail3(1) = list(2).Split(chr, 2)(0)
             'Split
             Dim btnText As Object = Detail3(1)
             If btnText.Contains("###") Then
                 btnText = Detail3(1).ToString.Split(New String() {"###"}, 2, StringSplitOptions.None)(0)
                 Dim colorArr1 As Object = Detail3(1).ToString.Split(New String() {"###"}, 2, StringSplitOptions.None)(1)
-                Button_Color(colorArr1.ToString.Trim, "4")
-                BeginInvoke(New MethodInvoker(Sub() Button4.BackColor = btn4col1))
+                Button_Color(colorArr1.ToString.Trim, "3")
+                BeginInvoke(New MethodInvoker(Sub() Button3.BackColor = btn3col1))
             End If
 
             Detail3(1) = btnText.ToString
             BeginInvoke(New ShowEnvButtonDelegate(AddressOf ShowEnvButton), Detail3)
+
         End If
 
-        'button 5'
-        If Not list(4).Equals("") Then
-            Detail4(0) = Button5
-            Detail4(1) = list(4).Split(chr, 2)(0)
+        'button 4'
+        If Not list(3).Equals("") Then
+            Detail4(0) = Button4
+            Detail4(1) = list(3).Split(chr, 2)(0)
 
             'Split
             Dim btnText As Object = Detail4(1)
             If btnText.Contains("###") Then
                 btnText = Detail4(1).ToString.Split(New String() {"###"}, 2, StringSplitOptions.None)(0)
                 Dim colorArr1 As Object = Detail4(1).ToString.Split(New String() {"###"}, 2, StringSplitOptions.None)(1)
-                Button_Color(colorArr1.ToString.Trim, "5")
-                BeginInvoke(New MethodInvoker(Sub() Button5.BackColor = btn5col1))
+                Button_Color(colorArr1.ToString.Trim, "4")
+                BeginInvoke(New MethodInvoker(Sub() Button4.BackColor = btn4col1))
             End If
 
             Detail4(1) = btnText.ToString
             BeginInvoke(New ShowEnvButtonDelegate(AddressOf ShowEnvButton), Detail4)
         End If
 
-        'button 6'
-        If Not list(5).Equals("") Then
-            Detail5(0) = Button6
-            Detail5(1) = list(5).Split(chr, 2)(0)
+        'button 5'
+        If Not list(4).Equals("") Then
+            Detail5(0) = Button5
+            Detail5(1) = list(4).Split(chr, 2)(0)
 
             'Split
             Dim btnText As Object = Detail5(1)
             If btnText.Contains("###") Then
                 btnText = Detail5(1).ToString.Split(New String() {"###"}, 2, StringSplitOptions.None)(0)
                 Dim colorArr1 As Object = Detail5(1).ToString.Split(New String() {"###"}, 2, StringSplitOptions.None)(1)
-                Button_Color(colorArr1.ToString.Trim, "6")
-                BeginInvoke(New MethodInvoker(Sub() Button6.BackColor = btn6col1))
+                Button_Color(colorArr1.ToString.Trim, "5")
+                BeginInvoke(New MethodInvoker(Sub() Button5.BackColor = btn5col1))
             End If
 
             Detail5(1) = btnText.ToString
             BeginInvoke(New ShowEnvButtonDelegate(AddressOf ShowEnvButton), Detail5)
+        End If
+
+        'button 6'
+        If Not list(5).Equals("") Then
+            Detail6(0) = Button6
+            Detail6(1) = list(5).Split(chr, 2)(0)
+
+            'Split
+            Dim btnText As Object = Detail6(1)
+            If btnText.Contains("###") Then
+                btnText = Detail6(1).ToString.Split(New String() {"###"}, 2, StringSplitOptions.None)(0)
+                Dim colorArr1 As Object = Detail6(1).ToString.Split(New String() {"###"}, 2, StringSplitOptions.None)(1)
+                Button_Color(colorArr1.ToString.Trim, "6")
+                BeginInvoke(New MethodInvoker(Sub() Button6.BackColor = btn6col1))
+            End If
+
+            Detail6(1) = btnText.ToString
+            BeginInvoke(New ShowEnvButtonDelegate(AddressOf ShowEnvButton), Detail6)
         End If
 
         ' This is queued after the button updates and BeginInvoke calls run in the order posted.
