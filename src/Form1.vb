@@ -1044,16 +1044,15 @@ Public Class Form1
             Detail1(1) = list(0).Split(chr, 2)(0)
 
             'Split
-            Dim btnText As Object = Detail1(1)
-            ' The text stays typed As Object, so Contains and Split here bind late at run time.
+            Dim btnText As String = Detail1(1)
             If btnText.Contains("###") Then
                 btnText = Detail1(1).ToString.Split(New String() {"###"}, 2, StringSplitOptions.None)(0)
-                Dim colorArr1 As Object = Detail1(1).ToString.Split(New String() {"###"}, 2, StringSplitOptions.None)(1)
-                Button_Color(colorArr1.ToString.Trim, "1")
+                Dim colorCodes As String = Detail1(1).ToString.Split(New String() {"###"}, 2, StringSplitOptions.None)(1)
+                Button_Color(colorCodes.Trim, "1")
                 BeginInvoke(New MethodInvoker(Sub() Button1.BackColor = btn1col1))
             End If
 
-            Detail1(1) = btnText.ToString
+            Detail1(1) = btnText
             BeginInvoke(New ShowEnvButtonDelegate(AddressOf ShowEnvButton), Detail1)
         Else
             Detail1(0) = Label2
@@ -1068,15 +1067,15 @@ Public Class Form1
             Detail2(1) = list(1).Split(chr, 2)(0)
 
             'Split
-            Dim btnText As Object = Detail2(1)
+            Dim btnText As String = Detail2(1)
             If btnText.Contains("###") Then
                 btnText = Detail2(1).ToString.Split(New String() {"###"}, 2, StringSplitOptions.None)(0)
-                Dim colorArr1 As Object = Detail2(1).ToString.Split(New String() {"###"}, 2, StringSplitOptions.None)(1)
-                Button_Color(colorArr1.ToString.Trim, "2")
+                Dim colorCodes As String = Detail2(1).ToString.Split(New String() {"###"}, 2, StringSplitOptions.None)(1)
+                Button_Color(colorCodes.Trim, "2")
                 BeginInvoke(New MethodInvoker(Sub() Button2.BackColor = btn2col1))
             End If
 
-            Detail2(1) = btnText.ToString
+            Detail2(1) = btnText
             BeginInvoke(New ShowEnvButtonDelegate(AddressOf ShowEnvButton), Detail2)
         End If
 
@@ -1085,15 +1084,15 @@ Public Class Form1
             Detail3(0) = Button3
             Detail3(1) = list(2).Split(chr, 2)(0)
             'Split
-            Dim btnText As Object = Detail3(1)
+            Dim btnText As String = Detail3(1)
             If btnText.Contains("###") Then
                 btnText = Detail3(1).ToString.Split(New String() {"###"}, 2, StringSplitOptions.None)(0)
-                Dim colorArr1 As Object = Detail3(1).ToString.Split(New String() {"###"}, 2, StringSplitOptions.None)(1)
-                Button_Color(colorArr1.ToString.Trim, "3")
+                Dim colorCodes As String = Detail3(1).ToString.Split(New String() {"###"}, 2, StringSplitOptions.None)(1)
+                Button_Color(colorCodes.Trim, "3")
                 BeginInvoke(New MethodInvoker(Sub() Button3.BackColor = btn3col1))
             End If
 
-            Detail3(1) = btnText.ToString
+            Detail3(1) = btnText
             BeginInvoke(New ShowEnvButtonDelegate(AddressOf ShowEnvButton), Detail3)
 
         End If
@@ -1104,15 +1103,15 @@ Public Class Form1
             Detail4(1) = list(3).Split(chr, 2)(0)
 
             'Split
-            Dim btnText As Object = Detail4(1)
+            Dim btnText As String = Detail4(1)
             If btnText.Contains("###") Then
                 btnText = Detail4(1).ToString.Split(New String() {"###"}, 2, StringSplitOptions.None)(0)
-                Dim colorArr1 As Object = Detail4(1).ToString.Split(New String() {"###"}, 2, StringSplitOptions.None)(1)
-                Button_Color(colorArr1.ToString.Trim, "4")
+                Dim colorCodes As String = Detail4(1).ToString.Split(New String() {"###"}, 2, StringSplitOptions.None)(1)
+                Button_Color(colorCodes.Trim, "4")
                 BeginInvoke(New MethodInvoker(Sub() Button4.BackColor = btn4col1))
             End If
 
-            Detail4(1) = btnText.ToString
+            Detail4(1) = btnText
             BeginInvoke(New ShowEnvButtonDelegate(AddressOf ShowEnvButton), Detail4)
         End If
 
@@ -1122,15 +1121,15 @@ Public Class Form1
             Detail5(1) = list(4).Split(chr, 2)(0)
 
             'Split
-            Dim btnText As Object = Detail5(1)
+            Dim btnText As String = Detail5(1)
             If btnText.Contains("###") Then
                 btnText = Detail5(1).ToString.Split(New String() {"###"}, 2, StringSplitOptions.None)(0)
-                Dim colorArr1 As Object = Detail5(1).ToString.Split(New String() {"###"}, 2, StringSplitOptions.None)(1)
-                Button_Color(colorArr1.ToString.Trim, "5")
+                Dim colorCodes As String = Detail5(1).ToString.Split(New String() {"###"}, 2, StringSplitOptions.None)(1)
+                Button_Color(colorCodes.Trim, "5")
                 BeginInvoke(New MethodInvoker(Sub() Button5.BackColor = btn5col1))
             End If
 
-            Detail5(1) = btnText.ToString
+            Detail5(1) = btnText
             BeginInvoke(New ShowEnvButtonDelegate(AddressOf ShowEnvButton), Detail5)
         End If
 
@@ -1140,15 +1139,15 @@ Public Class Form1
             Detail6(1) = list(5).Split(chr, 2)(0)
 
             'Split
-            Dim btnText As Object = Detail6(1)
+            Dim btnText As String = Detail6(1)
             If btnText.Contains("###") Then
                 btnText = Detail6(1).ToString.Split(New String() {"###"}, 2, StringSplitOptions.None)(0)
-                Dim colorArr1 As Object = Detail6(1).ToString.Split(New String() {"###"}, 2, StringSplitOptions.None)(1)
-                Button_Color(colorArr1.ToString.Trim, "6")
+                Dim colorCodes As String = Detail6(1).ToString.Split(New String() {"###"}, 2, StringSplitOptions.None)(1)
+                Button_Color(colorCodes.Trim, "6")
                 BeginInvoke(New MethodInvoker(Sub() Button6.BackColor = btn6col1))
             End If
 
-            Detail6(1) = btnText.ToString
+            Detail6(1) = btnText
             BeginInvoke(New ShowEnvButtonDelegate(AddressOf ShowEnvButton), Detail6)
         End If
 
