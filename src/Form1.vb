@@ -4,7 +4,7 @@ Imports Microsoft.VisualBasic.CallType
 
 Public Class Form1
     Public aplist As ArrayList
-    Dim chr() As Char = "="
+    Dim separator() As Char = "="
     Dim list(4) As String
     Dim admin As Boolean = False
     Dim auto_close As Boolean = False
@@ -264,7 +264,7 @@ Public Class Form1
 
         ComboBox1.Items.Clear()
         For Each i As String In aplist
-            ComboBox1.Items.Add(i.Split(chr)(0))
+            ComboBox1.Items.Add(i.Split(separator)(0))
         Next
     End Sub
 
@@ -439,10 +439,10 @@ Public Class Form1
         ' Run Function
         Try
             Dim address As String
-            If aplist(ComboBox1.SelectedIndex).Split(chr)(1).Contains("http") Then
-                address = String.Format("{0}/envlist.ini", aplist(ComboBox1.SelectedIndex).Split(chr)(1))
+            If aplist(ComboBox1.SelectedIndex).Split(separator)(1).Contains("http") Then
+                address = String.Format("{0}/envlist.ini", aplist(ComboBox1.SelectedIndex).Split(separator)(1))
             Else
-                address = String.Format("http://{0}/envlist.ini", aplist(ComboBox1.SelectedIndex).Split(chr)(1))
+                address = String.Format("http://{0}/envlist.ini", aplist(ComboBox1.SelectedIndex).Split(separator)(1))
             End If
 
             Functions.address = address
@@ -519,12 +519,12 @@ Public Class Form1
                 Java_Check(form_version)
             Else
                 Label4.Text = ""
-                StartStandalone(list(0).Split(chr, 2)(1))
+                StartStandalone(list(0).Split(separator, 2)(1))
             End If
         ElseIf form_version <= 12 Then
             If jdk_x86 = 1.8 Or jdk_x64 = 1.8 Or jre_x86 = 1.8 Or jre_x64 = 1.8 Then
                 Label4.Text = ""
-                StartStandalone(list(0).Split(chr, 2)(1))
+                StartStandalone(list(0).Split(separator, 2)(1))
             Else
                 Java_Check(form_version)
             End If
@@ -544,12 +544,12 @@ Public Class Form1
                 Java_Check(form_version)
             Else
                 Label4.Text = ""
-                StartStandalone(list(1).Split(chr, 2)(1))
+                StartStandalone(list(1).Split(separator, 2)(1))
             End If
         ElseIf form_version <= 12 Then
             If jdk_x86 = 1.8 Or jdk_x64 = 1.8 Or jre_x86 = 1.8 Or jre_x64 = 1.8 Then
                 Label4.Text = ""
-                StartStandalone(list(1).Split(chr, 2)(1))
+                StartStandalone(list(1).Split(separator, 2)(1))
             Else
                 Java_Check(form_version)
             End If
@@ -569,12 +569,12 @@ Public Class Form1
                 Java_Check(form_version)
             Else
                 Label4.Text = ""
-                StartStandalone(list(2).Split(chr, 2)(1))
+                StartStandalone(list(2).Split(separator, 2)(1))
             End If
         ElseIf form_version <= 12 Then
             If jdk_x86 = 1.8 Or jdk_x64 = 1.8 Or jre_x86 = 1.8 Or jre_x64 = 1.8 Then
                 Label4.Text = ""
-                StartStandalone(list(2).Split(chr, 2)(1))
+                StartStandalone(list(2).Split(separator, 2)(1))
             Else
                 Java_Check(form_version)
             End If
@@ -593,12 +593,12 @@ Public Class Form1
                 Java_Check(form_version)
             Else
                 Label4.Text = ""
-                StartStandalone(list(3).Split(chr, 2)(1))
+                StartStandalone(list(3).Split(separator, 2)(1))
             End If
         ElseIf form_version <= 12 Then
             If jdk_x86 = 1.8 Or jdk_x64 = 1.8 Or jre_x86 = 1.8 Or jre_x64 = 1.8 Then
                 Label4.Text = ""
-                StartStandalone(list(3).Split(chr, 2)(1))
+                StartStandalone(list(3).Split(separator, 2)(1))
             Else
                 Java_Check(form_version)
             End If
@@ -618,12 +618,12 @@ Public Class Form1
                 Java_Check(form_version)
             Else
                 Label4.Text = ""
-                StartStandalone(list(4).Split(chr, 2)(1))
+                StartStandalone(list(4).Split(separator, 2)(1))
             End If
         ElseIf form_version <= 12 Then
             If jdk_x86 = 1.8 Or jdk_x64 = 1.8 Or jre_x86 = 1.8 Or jre_x64 = 1.8 Then
                 Label4.Text = ""
-                StartStandalone(list(4).Split(chr, 2)(1))
+                StartStandalone(list(4).Split(separator, 2)(1))
             Else
                 Java_Check(form_version)
             End If
@@ -642,12 +642,12 @@ Public Class Form1
                 Java_Check(form_version)
             Else
                 Label4.Text = ""
-                StartStandalone(list(5).Split(chr, 2)(1))
+                StartStandalone(list(5).Split(separator, 2)(1))
             End If
         ElseIf form_version <= 12 Then
             If jdk_x86 = 1.8 Or jdk_x64 = 1.8 Or jre_x86 = 1.8 Or jre_x64 = 1.8 Then
                 Label4.Text = ""
-                StartStandalone(list(5).Split(chr, 2)(1))
+                StartStandalone(list(5).Split(separator, 2)(1))
             Else
                 Java_Check(form_version)
             End If
@@ -1041,7 +1041,7 @@ Public Class Form1
         'button 1'
         If Not list(0).Equals("") Then
             Detail1(0) = Button1
-            Detail1(1) = list(0).Split(chr, 2)(0)
+            Detail1(1) = list(0).Split(separator, 2)(0)
 
             'Split
             Dim btnText As String = Detail1(1)
@@ -1064,7 +1064,7 @@ Public Class Form1
         'button 2'
         If Not list(1).Equals("") Then
             Detail2(0) = Button2
-            Detail2(1) = list(1).Split(chr, 2)(0)
+            Detail2(1) = list(1).Split(separator, 2)(0)
 
             'Split
             Dim btnText As String = Detail2(1)
@@ -1082,7 +1082,7 @@ Public Class Form1
         'button 3'
         If Not list(2).Equals("") Then
             Detail3(0) = Button3
-            Detail3(1) = list(2).Split(chr, 2)(0)
+            Detail3(1) = list(2).Split(separator, 2)(0)
             'Split
             Dim btnText As String = Detail3(1)
             If btnText.Contains("###") Then
@@ -1100,7 +1100,7 @@ Public Class Form1
         'button 4'
         If Not list(3).Equals("") Then
             Detail4(0) = Button4
-            Detail4(1) = list(3).Split(chr, 2)(0)
+            Detail4(1) = list(3).Split(separator, 2)(0)
 
             'Split
             Dim btnText As String = Detail4(1)
@@ -1118,7 +1118,7 @@ Public Class Form1
         'button 5'
         If Not list(4).Equals("") Then
             Detail5(0) = Button5
-            Detail5(1) = list(4).Split(chr, 2)(0)
+            Detail5(1) = list(4).Split(separator, 2)(0)
 
             'Split
             Dim btnText As String = Detail5(1)
@@ -1136,7 +1136,7 @@ Public Class Form1
         'button 6'
         If Not list(5).Equals("") Then
             Detail6(0) = Button6
-            Detail6(1) = list(5).Split(chr, 2)(0)
+            Detail6(1) = list(5).Split(separator, 2)(0)
 
             'Split
             Dim btnText As String = Detail6(1)

@@ -46,9 +46,9 @@ Public Class Functions
                     If row.Equals("") Then
                     Else
                         If row.ToUpper.StartsWith("VERSION=") Then
-                            newVersion = row.Split(chr)(1)
+                            newVersion = row.Split(separator)(1)
                         ElseIf row.ToUpper.StartsWith("LINUX=") Then
-                            If row.ToUpper.Split(chr)(1).Equals("TRUE") Then
+                            If row.ToUpper.Split(separator)(1).Equals("TRUE") Then
                                 isLinux = True
                             End If
                         Else
@@ -77,8 +77,8 @@ Public Class Functions
         RaiseEvent ReadEnvListFinished(temp, newVersion, isLinux)
     End Sub
 
-    Dim chr As String = "="
-    Dim chr2 As String = "/"
+    Dim separator As String = "="
+    Dim slash As String = "/"
 
     Sub StartStandalone()
         CleanupLogs(BASE_LOG_DIR)
@@ -109,7 +109,7 @@ Public Class Functions
             If url.EndsWith("(!WEB)") Then
                 str_return = "QUARINO_IS_NO_1"
             Else
-                Dim url_web = url.Split(chr2)(0) & "//" & url.Split(chr2)(2) & "/DravonexJWS/WEB_IDXL024?QUARINO=THIS_IS_QUARINO"
+                Dim url_web = url.Split(slash)(0) & "//" & url.Split(slash)(2) & "/DravonexJWS/WEB_IDXL024?QUARINO=THIS_IS_QUARINO"
                 Dim oWebClient As New Net.WebClient
                 base64_get = oWebClient.DownloadString(url_web)
 
