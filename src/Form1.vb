@@ -306,11 +306,10 @@ Public Class Form1
     End Function
 
     ''' <summary>
-    ''' The argument is a String but callers pass a Double, and the "= 14" test converts it back.
     ''' Only the field for the chosen branch is assigned, so callers run Java_Reset first so that
     ''' values from a previous click don't carry over.
     ''' </summary>
-    Private Sub Java_Get(form_version As String)
+    Private Sub Java_Get(form_version As Double)
 
         'OpenBaan'
         If form_version = 14 Then
@@ -348,7 +347,7 @@ Public Class Form1
         End If
     End Sub
 
-    Private Sub Java_Check(form_version As String)
+    Private Sub Java_Check(form_version As Double)
         PictureBox2.Visible = True
         Label4.ForeColor = Color.FromName("red")
         Label4.Location = New Point(50, 347)

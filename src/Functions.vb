@@ -206,6 +206,6 @@ Public Class Functions
     Public url As String
     Public JavaHome As String
     Public version As String
-    Public linux As String
+    Public linux As Boolean
     Public languages As String
 End Class
