@@ -62,7 +62,6 @@ Public Class Form1
     ''' exactly, even if MouseDown fires more than once.
     ''' </summary>
     Private originalLocations As New Dictionary(Of Button, Point)
-    Private button_temp As Button
 
     Public Sub New()
         ' This call is required by the designer.
@@ -840,7 +839,7 @@ Public Class Form1
     ''' <summary>
     ''' This handler follows whatever NotifyIcon is assigned to the WithEvents field notifyIcon1.
     ''' </summary>
-    Private Sub ntfSystemInfo_DoubleClick(ByVal sender As Object, ByVal e As EventArgs) Handles notifyIcon1.DoubleClick
+    Private Sub notifyIcon1_DoubleClick(ByVal sender As Object, ByVal e As EventArgs) Handles notifyIcon1.DoubleClick
         notifyIcon1.Visible = False
         Show()
     End Sub
