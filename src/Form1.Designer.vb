@@ -215,7 +215,7 @@ Partial Class Form1
         Me.admin_button.FlatStyle = System.Windows.Forms.FlatStyle.Flat
         Me.admin_button.Font = New System.Drawing.Font("微軟正黑體", 6.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(136, Byte))
         Me.admin_button.ForeColor = System.Drawing.SystemColors.HighlightText
-        Me.admin_button.Image = My.Resources.Resources.shejiyeiconclndek3pd3s
+        Me.admin_button.Image = My.Resources.Resources.settings_icon
         Me.admin_button.Location = New System.Drawing.Point(198, 7)
         Me.admin_button.Name = "admin_button"
         Me.admin_button.Size = New System.Drawing.Size(20, 21)

@@ -26,9 +26,9 @@ Namespace My.Resources
             End Get
         End Property
 
-        Friend ReadOnly Property shejiyeiconclndek3pd3s() As System.Drawing.Bitmap
+        Friend ReadOnly Property settings_icon() As System.Drawing.Bitmap
             Get
-                Return CType(ResourceManager.GetObject("shejiyeiconclndek3pd3s"), System.Drawing.Bitmap)
+                Return CType(ResourceManager.GetObject("settings_icon"), System.Drawing.Bitmap)
             End Get
         End Property
 
