@@ -175,7 +175,6 @@ Public Class Functions
                 myProcessStartInfo.WindowStyle = ProcessWindowStyle.Hidden
                 myProcessStartInfo.WorkingDirectory = BASE_LOG_DIR
                 myProcess.StartInfo = myProcessStartInfo
-                myProcess.EnableRaisingEvents = True
                 AddHandler myProcess.OutputDataReceived, writeLine
                 AddHandler myProcess.ErrorDataReceived, writeLine
                 AddHandler myProcess.Exited, Sub(sender, e)
@@ -192,6 +191,7 @@ Public Class Functions
                 End Try
                 myProcess.BeginOutputReadLine()
                 myProcess.BeginErrorReadLine()
+                myProcess.EnableRaisingEvents = True
                 success = True
 
             Catch ex As Exception
