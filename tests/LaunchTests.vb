@@ -102,7 +102,7 @@ Public Class LaunchTests
                 Dim f = StartForm1()
                 Assert.Equal("Portal", f.Button1.Text)
                 f.Button1.PerformClick()
-                WaitFor(Function() File.Exists("browser.log") AndAlso f.Button1.Enabled)
+                WaitFor(Function() File.Exists("browser.log") AndAlso ReadShared("browser.log").Length = 1 AndAlso f.Button1.Enabled)
                 Assert.Equal({"http://127.0.0.1:1/web"}, ReadShared("browser.log"))
                 Assert.Empty(Logs())
                 Assert.Empty(Dialogs)

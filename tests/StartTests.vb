@@ -109,7 +109,7 @@ Public Class StartTests
                 UseBrowser("http://www.jalmeto.example")
                 Dim f = StartForm1()
                 Raise(f.LinkLabel1, "OnLinkClicked", New LinkLabelLinkClickedEventArgs(f.LinkLabel1.Links(0)))
-                WaitFor(Function() File.Exists("browser.log"))
+                WaitFor(Function() File.Exists("browser.log") AndAlso ReadShared("browser.log").Length = 1)
                 Assert.Equal({"http://www.jalmeto.example"}, ReadShared("browser.log"))
                 Finish(f)
             End Sub)
